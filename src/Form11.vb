@@ -17,12 +17,12 @@ Public Class Form11
         Dim z As Integer
 
         ' The window and button captions come from generale at fixed indexes.
-        Me.Text = generale.Item(104)
+        Me.Text = generale(104)
 
 
-        Button1.Text = generale.Item(67)
-        Button2.Text = generale.Item(68)
-        Button3.Text = generale.Item(50)
+        Button1.Text = generale(67)
+        Button2.Text = generale(68)
+        Button3.Text = generale(50)
 
 
         ' Every handler opens its own Jet connection to the database file in nomefera.

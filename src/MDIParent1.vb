@@ -17,6 +17,7 @@ Partial Public Class MDIParent1
     Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
     Friend WithEvents ToolsMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
     Friend WithEvents StampaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -29,7 +30,7 @@ Partial Public Class MDIParent1
     ''' Holds every outline node by its numeric id from trw.txt. It must be large enough for the
     ''' highest id in the file.
     ''' </summary>
-    Public a() As System.Windows.Forms.TreeNode
+    Public a() As System.Windows.Forms.TreeNode = Module1.a
 
 
     Private Sub ShowNewForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click, NewToolStripButton.Click
@@ -152,7 +153,7 @@ Partial Public Class MDIParent1
             Form6.Close()
             Form8.Close()
             grafici.Close()
-            Form8.caricad()
+            caricad()
             Panel1.Visible = True
             Me.TreeView1.Nodes.Clear()
             Form1.MdiParent = Me

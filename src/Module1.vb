@@ -18,6 +18,7 @@ Module Module1
     Public risultatoru As String
     Public risultatoha As String
     Public ncontrolli1 As Integer
+    Public rfa, rfb, rfc, rfd, rfe, rff As Object
     Public nomefileimg As String
     ''' <summary>
     ''' Every argument is ByRef, so each goes as a pointer to a 32-bit Integer or 64-bit Double, and

@@ -1,0 +1,5 @@
+Module Avvio
+    Sub Main()
+        Application.Run(MDIParent1)
+    End Sub
+End Module

@@ -1,0 +1,6 @@
+''' <summary>
+''' A plain window: the main window shows and hides it beside the other screens.
+''' </summary>
+Public Class Form2
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,117 @@
+''' <summary>
+''' One sheet: the items of f&lt;formazioni&gt;-it.txt, with the answers saved in the row of table
+''' formazioni whose id is ciclochiuso + 1. A tb item keeps its text, a cb item
+''' "&lt;option&gt;--&lt;label&gt;", an op item the Name of the chosen option button, or "-".
+''' </summary>
+Public Class Form6
+    Private ReadOnly campi As New Dictionary(Of Integer, Control)
+
+    Private Function Connessione() As OleDbConnection
+        Return New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
+    End Function
+
+    Private Sub Form6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Button1.Text = generale(3)
+        Button2.Text = generale(50)
+        Dim cn As OleDbConnection = Connessione()
+        cn.Open()
+        Dim comando As New OleDbCommand("SELECT * FROM " & formazioni & " where id = ?", cn)
+        comando.Parameters.AddWithValue("?", ciclochiuso + 1)
+        Dim riga As OleDbDataReader = comando.ExecuteReader()
+        Dim salvata As Boolean = riga.Read()
+        cn.Close()
+        Dim lettore As New IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
+        Dim linea As String = lettore.ReadLine()
+        While linea IsNot Nothing
+            If linea <> "" Then
+                ' class.item;question;kind--label1--label2...; item 0 is the heading
+                Dim parti() As String = Split(linea, ";")
+                Dim voce As Integer = Split(parti(0), ".")(1)
+                Dim risposte() As String = Split(parti(2), "--")
+                If voce = 0 Then
+                    Me.Text = parti(1)
+                Else
+                    Dim valore As String = If(salvata, riga(CStr(voce)).ToString(), "")
+                    FlowLayoutPanel1.Controls.Add(New Label With {.AutoSize = True, .Text = parti(1)})
+                    Dim campo As Control
+                    If risposte(0) = "cb" Then
+                        Dim lista As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 300}
+                        For k As Integer = 1 To UBound(risposte)
+                            lista.Items.Add(risposte(k))
+                        Next
+                        lista.SelectedIndex = If(valore = "", 0, CInt(Split(valore, "--")(0)) - 1)
+                        campo = lista
+                    ElseIf risposte(0) = "op" Then
+                        campo = New FlowLayoutPanel With {.AutoSize = True}
+                        For k As Integer = 1 To UBound(risposte)
+                            Dim nome As String = "Fp" & formazioni & "-" & voce & "-" & k
+                            campo.Controls.Add(New RadioButton With {.Name = nome, .Text = risposte(k), .AutoSize = True, .Checked = (nome = valore)})
+                        Next
+                    Else
+                        campo = New TextBox With {.Width = 300, .Text = valore}
+                    End If
+                    campo.Margin = New Padding(3, 3, 3, 12)
+                    campo.Parent = FlowLayoutPanel1
+                    campi(voce) = campo
+                End If
+            End If
+            linea = lettore.ReadLine()
+        End While
+        lettore.Close()
+    End Sub
+
+    Private Function Valore(ByVal campo As Control) As String
+        If TypeOf campo Is ComboBox Then Return CType(campo, ComboBox).SelectedIndex + 1 & "--" & campo.Text
+        If TypeOf campo Is TextBox Then Return campo.Text
+        For Each scelta As RadioButton In campo.Controls
+            If scelta.Checked Then Return scelta.Name
+        Next
+        Return "-"
+    End Function
+
+    ' Avanti: saves the row (the update, else the insert), then goes on to the next sheet.
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim colonne As New List(Of String)
+        For Each voce As Integer In campi.Keys
+            colonne.Add("[" & voce & "]")
+        Next
+        Dim cn As OleDbConnection = Connessione()
+        cn.Open()
+        Dim modifica As New OleDbCommand("UPDATE " & formazioni & " SET " & String.Join(" = ?, ", colonne) & " = ? WHERE id = ?", cn)
+        Dim inserisci As New OleDbCommand("INSERT INTO " & formazioni & " (" & String.Join(", ", colonne) & ", id) VALUES (" & New String("?"c, colonne.Count).Replace("?", "?, ") & "?)", cn)
+        For Each campo As Control In campi.Values
+            modifica.Parameters.AddWithValue("?", Valore(campo))
+            inserisci.Parameters.AddWithValue("?", Valore(campo))
+        Next
+        modifica.Parameters.AddWithValue("?", ciclochiuso + 1)
+        inserisci.Parameters.AddWithValue("?", ciclochiuso + 1)
+        Dim nuova As Boolean = modifica.ExecuteNonQuery() = 0
+        If nuova Then inserisci.ExecuteNonQuery()
+        cn.Close()
+        If formazioni = 5 And nuova Then
+            Form5.TreeView1.Nodes.Add(CStr(ciclochiuso + 1), campi(1).Text)
+            MDIParent1.aggiorna()
+        End If
+        Select Case formazioni
+            Case 22
+                Form9.verini(Me.Text)
+            Case 23
+                Form9.verisi(Me.Text)
+            Case 13, 16 To 21
+                stosumetodi = 0
+                Me.Close()
+                Form9.Close()
+                Form9.MdiParent = MDIParent1
+                Form9.Show()
+            Case Else
+                formazioni = formazioni + 1
+                Form5.cicloa()
+        End Select
+    End Sub
+
+    ' Chiudi: leaves the sheet, so that the tree may switch screens again.
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        stosumetodi = 0
+        Me.Close()
+    End Sub
+End Class
