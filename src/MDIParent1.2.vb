@@ -269,10 +269,8 @@ Partial Public Class MDIParent1
                     grafici.Hide()
                     Form5.Show()
                     Form5.Left = Panel1.Width + 50
-                    ' Names are "7" followed by the id, so 71 gives cycle 0 and 74 gives cycle 3.
-                    ' The subtraction lines up only for one-digit ids: id 10 gives name 710 and
-                    ' cycle 639.
-                    ciclochiuso = CInt(CDbl(t(0)) - 71)
+                    ' Names are "7" followed by the id, so 71 gives cycle 0 and 710 gives cycle 9.
+                    ciclochiuso = CInt(Mid(t(0), 2)) - 1
                     ' mostra7 is set before cicloa is called.
                     mostra7 = 1
                     Form5.cicloa()
