@@ -20,7 +20,7 @@ Partial Public Class MDIParent1
             Else
                 If risultatoverifica(i) = 0 Then
                     risultatoniosh = generale(24)
-                Else : risultatoniosh = generale(25) & motivoniosh(1)
+                Else : risultatoniosh = generale(25) & motivoniosh(i)
                 End If
             End If
         Else : risultatoniosh = generale(26)
@@ -40,7 +40,7 @@ Partial Public Class MDIParent1
             Else
                 If risultatoverifica1(i) = 0 Then
                     risultatolm = generale(24)
-                Else : risultatolm = (generale(27) & motivostrain(1))
+                Else : risultatolm = (generale(27) & motivostrain(i))
                 End If
             End If
         Else : risultatolm = generale(26)

@@ -13,13 +13,13 @@ Module Ambiente
         Directory.CreateDirectory(Cartella)
         Dim apri As String = Path.Combine(Cartella, "xdg-open")
         File.WriteAllText(apri, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & Aperti & "'" & vbLf)
-        Process.Start("chmod", "+x " & apri).WaitForExit()
+        Shell("chmod +x " & apri, AppWinStyle.Hide, True)
         Environment.SetEnvironmentVariable("PATH", Cartella & ":" & Environment.GetEnvironmentVariable("PATH"))
+        My.Computer.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Lingua"), Lingua, True)
     End Sub
 
     ''' <summary>
-    ''' Every window of the program gone, the language folder in place (with the language chosen, or
-    ''' not yet), and nothing opened so far.
+    ''' Every window of the program gone, the language chosen or not yet, and nothing opened so far.
     ''' </summary>
     Public Sub Prepara(Optional ByVal linguaScelta As Boolean = True)
         For Each finestra As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -29,7 +29,6 @@ Module Ambiente
         For Each p As PropertyInfo In forms.GetType().GetProperties()
             If GetType(Form).IsAssignableFrom(p.PropertyType) Then p.SetValue(forms, Nothing)
         Next
-        My.Computer.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Lingua"), Lingua, True)
         If linguaScelta Then File.WriteAllText(Lingua & "/setuplingue.txt", "it") Else File.Delete(Lingua & "/setuplingue.txt")
         File.WriteAllText(Aperti, "")
         nomefera = ""
@@ -41,7 +40,7 @@ Module Ambiente
     ''' <summary>A new path for an assessment file, in the tests' folder.</summary>
     Public Function NuovoPercorso(Optional ByVal estensione As String = ".egd") As String
         contatore += 1
-        Return Path.Combine(Cartella, "prova" & Process.GetCurrentProcess().Id & "-" & contatore & estensione)
+        Return Path.Combine(Cartella, "prova" & Now.Ticks & "-" & contatore & estensione)
     End Function
 
     ''' <summary>A copy of the program's template with the given actions (ids 1, 2, ...) in table 5.</summary>
