@@ -24,6 +24,7 @@ Public Class Form5
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Form11.MdiParent = MDIParent1
         Form11.Show()
+        Form11.Left = MDIParent1.Panel1.Width + 50
     End Sub
 
     ''' <summary>

@@ -103,6 +103,7 @@ Public Class Form6
                 Form9.Close()
                 Form9.MdiParent = MDIParent1
                 Form9.Show()
+                Form9.Left = MDIParent1.Panel1.Width + 50
             Case Else
                 formazioni = formazioni + 1
                 Form5.cicloa()

@@ -17,7 +17,7 @@ Public Class grafici
         Dim azioni As OleDbDataReader = New OleDbCommand("SELECT * FROM 5 order by id asc", cn).ExecuteReader()
         While azioni.Read()
             FlowLayoutPanel1.Controls.Add(New Label With {.AutoSize = True, .Text = azioni("1"), .Font = New Font(Font, FontStyle.Bold)})
-            Dim obiettivo, raggiunto As Double
+            Dim obiettivo As Double = 0, raggiunto As Double = 0
             Dim barre As Integer = 0
             For k As Integer = 0 To 7
                 Dim comando As New OleDbCommand("SELECT * FROM ergoazioni where idazione = ? AND form = ?", cn)
