@@ -71,14 +71,11 @@ Public Class Form6
 
     ' Avanti: saves the row (the update, else the insert), then goes on to the next sheet.
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim colonne As New List(Of String)
-        For Each voce As Integer In campi.Keys
-            colonne.Add("[" & voce & "]")
-        Next
+        Dim colonne As IEnumerable(Of String) = campi.Keys.Select(Function(voce) "[" & voce & "]")
         Dim cn As OleDbConnection = Connessione()
         cn.Open()
         Dim modifica As New OleDbCommand("UPDATE " & formazioni & " SET " & String.Join(" = ?, ", colonne) & " = ? WHERE id = ?", cn)
-        Dim inserisci As New OleDbCommand("INSERT INTO " & formazioni & " (" & String.Join(", ", colonne) & ", id) VALUES (" & New String("?"c, colonne.Count).Replace("?", "?, ") & "?)", cn)
+        Dim inserisci As New OleDbCommand("INSERT INTO " & formazioni & " (" & String.Join(", ", colonne) & ", id) VALUES (" & String.Join(", ", Enumerable.Repeat("?", campi.Count + 1)) & ")", cn)
         For Each campo As Control In campi.Values
             modifica.Parameters.AddWithValue("?", Valore(campo))
             inserisci.Parameters.AddWithValue("?", Valore(campo))
