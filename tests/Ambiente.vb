@@ -37,6 +37,12 @@ Module Ambiente
         ncicli = 0
     End Sub
 
+    ''' <summary>The program started as a user starts it, with the file opened from the start dialog.</summary>
+    Public Sub Apri(ByVal percorso As String)
+        Prepara()
+        Rispondi(Sub() MDIParent1.Show(), New Action(Of Form)(Sub(f) DirectCast(f, Form8).Button2.PerformClick()), percorso)
+    End Sub
+
     ''' <summary>A new path for an assessment file, in the tests' folder.</summary>
     Public Function NuovoPercorso(Optional ByVal estensione As String = ".egd") As String
         contatore += 1

@@ -1,12 +1,6 @@
 ''' <summary>Jobs 6 to 9: the outline, the actions and their sheets, the methods, the order of the actions.</summary>
 <TestFixture()> Public Class AzioniTests
 
-    ' The program started on the file, opened from the start dialog.
-    Private Shared Sub Apri(ByVal percorso As String)
-        Prepara()
-        Rispondi(Sub() MDIParent1.Show(), New Action(Of Form)(Sub(f) DirectCast(f, Form8).Button2.PerformClick()), percorso)
-    End Sub
-
     Private Shared Function Voce(ByVal ParamArray indici() As Integer) As TreeNode
         Dim nodo As TreeNode = MDIParent1.TreeView1.Nodes(0)
         For Each i As Integer In indici

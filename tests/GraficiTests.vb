@@ -10,8 +10,7 @@
         Sql(percorso, "INSERT INTO ergoazioni (idazione, form, sp, tsp) VALUES (1, '6', 3, 4)")
         Sql(percorso, "INSERT INTO ergoazioni (idazione, form, eas, teas) VALUES (1, '8', 1, 3)")
         Sql(percorso, "INSERT INTO ergoazioni (idazione, form, esec, tesec) VALUES (2, '13', 1, 2)")
-        Prepara()
-        Rispondi(Sub() MDIParent1.Show(), New Action(Of Form)(Sub(f) DirectCast(f, Form8).Button2.PerformClick()), percorso)
+        Apri(percorso)
         Dim attese() As String = {"Cassa", "Sostanze pericolose: 75%", "Azioni e sforzi: 33%", "Totale: 57%",
                                   "Scaffali", "Esecuzione del lavoro: 50%", "Totale: 50%", "Magazzino"}
 

@@ -1,11 +1,6 @@
 ''' <summary>Jobs 11 and 12: the report, the guide and the checklist, About and Exit.</summary>
 <TestFixture()> Public Class StampaTests
 
-    Private Shared Sub Apri(ByVal percorso As String)
-        Prepara()
-        Rispondi(Sub() MDIParent1.Show(), New Action(Of Form)(Sub(f) DirectCast(f, Form8).Button2.PerformClick()), percorso)
-    End Sub
-
     ' Company data, two actions with their sheets, scores with fine set for Cassa, checklist
     ' faults for both, and the bars of Cassa.
     Private Shared Function ValutazioneCompleta() As String

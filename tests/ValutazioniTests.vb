@@ -62,8 +62,7 @@
         Assert.AreEqual("valore 4", Leggi(percorso, "SELECT ""4"" FROM ""1"""))
         Assert.AreEqual(percorso, Leggi(percorso, "SELECT ""1"" FROM ""1"""))
 
-        Prepara()
-        Rispondi(Sub() MDIParent1.Show(), New Action(Of Form)(Sub(f) DirectCast(f, Form8).Button2.PerformClick()), percorso)
+        Apri(percorso)
         Assert.AreEqual("valore 7", Form1.tb1(7).Text)
         Form1.tb1(3).Text = "cambiato"
         Form1.Button2.PerformClick()
