@@ -486,11 +486,11 @@ Partial Public Class MDIParent1
                                 End If
                                 If idsceltomm = "op" AndAlso zx > 0 Then
                                     selezionem = domandam.ToString
+                                    numfogm = ""
                                     If dataread5(idcodclassc - 1).ToString <> "-" Then
                                         ' An op value with no third part, or with an index beyond
                                         ' the labels, throws. The Catch leaves numfogm empty.
                                         Try
-                                            numfogm = ""
                                             Dim rispfinm As Object
                                             rispfinm = Split(dataread5(idcodclassc - 1).ToString, "-")(2)
                                             numfogm = rispostem(rispfinm)
@@ -961,7 +961,7 @@ Partial Public Class MDIParent1
                     spaziopdf = 10
                     iazpdf = iazpdf - 25
 
-                    mypage.addText(generale(23), 10, iazpdf, mydoc.getFontReference(predefinedFont.csHelvetica), 7)
+                    mypage.addText(generale(22), 10, iazpdf, mydoc.getFontReference(predefinedFont.csHelvetica), 7)
 
                     spaziopdf = 10
                     iazpdf = iazpdf - 25

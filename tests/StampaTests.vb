@@ -1,8 +1,8 @@
 ''' <summary>Jobs 11 and 12: the report, the guide and the checklist, About and Exit.</summary>
 <TestFixture()> Public Class StampaTests
 
-    ' Company data, two actions with their sheets, scores with fine set for Cassa, checklist
-    ' faults for both, and the bars of Cassa.
+    ' Company data, two actions with their sheets (an option item of Cassa unanswered), scores
+    ' with fine set for Cassa, checklist faults for both, and the bars of Cassa.
     Private Shared Function ValutazioneCompleta() As String
         Dim percorso As String = Valutazione("Cassa", "Scaffali")
         Sql(percorso, "UPDATE ""5"" SET ""4"" = '8', ""5"" = '30'")
@@ -21,6 +21,8 @@
         Sql(percorso, "INSERT INTO ""23"" (""2"", id) VALUES ('Fp23-2-1', 2)")
         Sql(percorso, "INSERT INTO ergoazioni (idazione, form, sp, tsp) VALUES (1, '6', 3, 4)")
         Sql(percorso, "INSERT INTO ergoazioni (idazione, form, ep, tep) VALUES (1, '7', 1, 2)")
+        Sql(percorso, "INSERT INTO ergoazioni (idazione, form, esec, tesec) VALUES (1, '13', 1, 3)")
+        Sql(percorso, "INSERT INTO ""10"" (""1"", ""2"", id) VALUES ('1--Adeguato', '-', 1)")
         Return percorso
     End Function
 
@@ -45,9 +47,11 @@
                                      "Condizioni per il metodo NIOSH non rispettate: , Carico instabile",
                                      "Condizioni per il metodo NIOSH non rispettate: , Sollevamento con una sola mano",
                                      "Condizioni per il metodo Liberty Mutual non rispettate: , Pavimento scivoloso o in pendenza",
-                                     "Risultati per azione", "Azione: Cassa", "75%", "50%", "67%"}
+                                     "- Microclima: Adeguato"}
             StringAssert.Contains(parte, relazione)
         Next
+        Assert.That(relazione, Does.Match("Illuminazione adeguata\?: *\n"))
+        Assert.That(relazione, Does.Match("Risultati per azione\s+Azione: Cassa\s+Sostanze pericolose\s+75%\s+Ergonomia del posto di lavoro\s+50%\s+Esecuzione del lavoro\s+33%\s+Totale\s+56%"))
         StringAssert.DoesNotContain("Azione: Scaffali", relazione)
     End Sub
 
