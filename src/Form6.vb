@@ -69,21 +69,35 @@ Public Class Form6
         Return "-"
     End Function
 
-    ' Avanti: saves the row (the update, else the insert), then goes on to the next sheet.
+    ' The update, else the insert, each given the same values in the same order; True when it inserted.
+    Private Function Salva(ByVal cn As OleDbConnection, ByVal aggiorna As String, ByVal inserisci As String, ByVal valori As IEnumerable(Of Object)) As Boolean
+        Dim comandi() As OleDbCommand = {New OleDbCommand(aggiorna, cn), New OleDbCommand(inserisci, cn)}
+        For Each comando As OleDbCommand In comandi
+            For Each v As Object In valori
+                comando.Parameters.AddWithValue("?", v)
+            Next
+        Next
+        If comandi(0).ExecuteNonQuery() > 0 Then Return False
+        comandi(1).ExecuteNonQuery()
+        Return True
+    End Function
+
+    ' Avanti: saves the row, and for sheets 6 to 13 its result in ergoazioni (the items answered,
+    ' neither empty nor "-", of all its items), then goes on to the next sheet.
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim colonne As IEnumerable(Of String) = campi.Keys.Select(Function(voce) "[" & voce & "]")
+        Dim valori As List(Of Object) = campi.Values.Select(Function(campo) CObj(Valore(campo))).ToList()
         Dim cn As OleDbConnection = Connessione()
         cn.Open()
-        Dim modifica As New OleDbCommand("UPDATE " & formazioni & " SET " & String.Join(" = ?, ", colonne) & " = ? WHERE id = ?", cn)
-        Dim inserisci As New OleDbCommand("INSERT INTO " & formazioni & " (" & String.Join(", ", colonne) & ", id) VALUES (" & String.Join(", ", Enumerable.Repeat("?", campi.Count + 1)) & ")", cn)
-        For Each campo As Control In campi.Values
-            modifica.Parameters.AddWithValue("?", Valore(campo))
-            inserisci.Parameters.AddWithValue("?", Valore(campo))
-        Next
-        modifica.Parameters.AddWithValue("?", ciclochiuso + 1)
-        inserisci.Parameters.AddWithValue("?", ciclochiuso + 1)
-        Dim nuova As Boolean = modifica.ExecuteNonQuery() = 0
-        If nuova Then inserisci.ExecuteNonQuery()
+        Dim nuova As Boolean = Salva(cn, "UPDATE " & formazioni & " SET " & String.Join(" = ?, ", colonne) & " = ? WHERE id = ?",
+                                     "INSERT INTO " & formazioni & " (" & String.Join(", ", colonne) & ", id) VALUES (" & String.Join(", ", Enumerable.Repeat("?", campi.Count + 1)) & ")",
+                                     valori.Concat({ciclochiuso + 1}))
+        If formazioni >= 6 And formazioni <= 13 Then
+            Dim colonna As String = grafici.raggiunti(formazioni - 6)
+            Salva(cn, "UPDATE ergoazioni SET " & colonna & " = ?, t" & colonna & " = ? WHERE idazione = ? AND form = ?",
+                  "INSERT INTO ergoazioni (" & colonna & ", t" & colonna & ", idazione, form) VALUES (?, ?, ?, ?)",
+                  {valori.Where(Function(v) v <> "" And v <> "-").Count(), valori.Count, ciclochiuso + 1, CStr(formazioni)})
+        End If
         cn.Close()
         If formazioni = 5 And nuova Then
             Form5.TreeView1.Nodes.Add(CStr(ciclochiuso + 1), campi(1).Text)

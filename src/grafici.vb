@@ -3,8 +3,8 @@
 ''' ergoazioni, and one overall bar, each the achieved share of its target as the report computes it.
 ''' </summary>
 Public Class grafici
-    ' The achieved column of forms 6 to 13; the target column is the same name after "t".
-    Private ReadOnly raggiunti() As String = {"sp", "ep", "eas", "eaa", "ef", "eo", "dpi", "esec"}
+    ' The achieved column of forms 6 to 13 (here and in Form6); the target column is the same name after "t".
+    Public Shared ReadOnly raggiunti() As String = {"sp", "ep", "eas", "eaa", "ef", "eo", "dpi", "esec"}
 
     Private Sub grafici_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mostragrafici()

@@ -126,6 +126,15 @@ Module Ambiente
         GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(albero, {New TreeNodeMouseClickEventArgs(nodo, MouseButtons.Left, 1, 0, 0)})
     End Sub
 
+    ''' <summary>The node of the outline below its first root, by the index at each level.</summary>
+    Public Function Voce(ByVal ParamArray indici() As Integer) As TreeNode
+        Dim nodo As TreeNode = MDIParent1.TreeView1.Nodes(0)
+        For Each i As Integer In indici
+            nodo = nodo.Nodes(i)
+        Next
+        Return nodo
+    End Function
+
     ''' <summary>Lets the program run its pending messages and timers until the condition holds.</summary>
     Public Function Attendi(ByVal condizione As Func(Of Boolean)) As Boolean
         Dim limite As Date = Now.AddSeconds(10)

@@ -1,14 +1,6 @@
 ''' <summary>Jobs 6 to 9: the outline, the actions and their sheets, the methods, the order of the actions.</summary>
 <TestFixture()> Public Class AzioniTests
 
-    Private Shared Function Voce(ByVal ParamArray indici() As Integer) As TreeNode
-        Dim nodo As TreeNode = MDIParent1.TreeView1.Nodes(0)
-        For Each i As Integer In indici
-            nodo = nodo.Nodes(i)
-        Next
-        Return nodo
-    End Function
-
     Private Shared Function Testi() As List(Of TextBox)
         Return Form6.FlowLayoutPanel1.Controls.OfType(Of TextBox)().ToList()
     End Function
