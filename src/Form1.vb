@@ -156,6 +156,7 @@ Public Class Form1
                 cn.Close()
             End If
         Catch ex As Exception
+            cn.Close()
             MsgBox(ex.Message)
         End Try
 
@@ -281,6 +282,7 @@ Public Class Form1
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        cn.Close()
 
     End Sub
 

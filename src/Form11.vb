@@ -84,6 +84,7 @@ Public Class Form11
 
             tot = "SELECT COUNT(*) FROM 5"
             totale = New OleDbCommand(tot, c).ExecuteScalar
+            c.Close()
             Dim s As String = e.Node.Text
             Replace(s, "'", "''")
         End If

@@ -23,13 +23,12 @@ Public Class Form13
 
                 ' Lines of two characters or fewer are skipped.
                 If testo3.ToString.Length > 2 Then
-                    linguanr = linguanr + 1
                     ' A line reads "code-name": the code goes to lingua, the name to the list, at
-                    ' the same index.
+                    ' the same index. A line without the dash adds neither.
                     Dim line2 As Object = testo3.Split("-")
-                    lingua(linguanr) = line2(0)
-
                     ListBox1.Items.Add(line2(1))
+                    linguanr = linguanr + 1
+                    lingua(linguanr) = line2(0)
                 End If
 
 

@@ -84,6 +84,7 @@ Public Class Form9
 
         Loop
         dbcentrale.Close()
+        dbcentrale2.Close()
     End Sub
     Private Sub Form9_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -142,6 +143,8 @@ Public Class Form9
             riprendiattiva(ncicli)
 
         Loop
+        dbcentrale.Close()
+        dbcentrale2.Close()
 
         proprieta = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
 
@@ -260,11 +263,10 @@ Public Class Form9
 
         stringa = stringa + ")"
         Dim stri As String
-        stri = "UPDATE " & formazioni & " SET "
-        stri = stri & " [" & cippa & "]= ?,"
-        stri = stri & " [" & cicloc & "]= ?,"
-        stri = stri & " [" & cippaselez & "]= ?, where ind = ?"
-        stringa = stringa + ")"
+        stri = "UPDATE attiva SET "
+        stri = stri & " [sender]= ?,"
+        stri = stri & " [cicloc]= ?,"
+        stri = stri & " [selezione]= ? where indi = ?"
         proprieta = proprieta & nomefera
 
         Dim dbs As OleDbConnection = New OleDbConnection(proprieta)
@@ -295,6 +297,7 @@ Public Class Form9
                 dbs.Close()
             End If
         Catch ex As Exception
+            dbs.Close()
             MsgBox(ex.Message)
 
         End Try

@@ -5,7 +5,7 @@ Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Resets the shared assessment state. Counters and the per-cycle arrays for indices 0 to 100
+    ''' Resets the shared assessment state. Counters and the per-cycle arrays for indices 0 to 1000
     ''' go back to 0 or Nothing.
     ''' </summary>
     Sub azzera()
@@ -13,8 +13,8 @@ Partial Public Class MDIParent1
         ciao = ""
         nomea = ""
         contarisposte = 0
-        attiva(100, 100) = Nothing
-        attiva1(100, 100, 100) = Nothing
+        ReDim attiva(100, 100)
+        ReDim attiva1(100, 100, 100)
 
         rfa = Nothing
         rfb = Nothing
@@ -39,7 +39,7 @@ Partial Public Class MDIParent1
         mostra7 = Nothing
         comandaf = Nothing
         formazioni = Nothing
-        For h As Integer = 0 To 100
+        For h As Integer = 0 To 1000
             sostanzep(h) = 0
             contasostanzep(h) = 0
             ergopo(h) = 0
@@ -53,6 +53,9 @@ Partial Public Class MDIParent1
             azorg(h) = 0
             contaazorg(h) = 0
             ocrasi(h) = Nothing
+            sindexsi(h) = Nothing
+            halsi(h) = Nothing
+            rulasi(h) = Nothing
             nioshattivo(h) = Nothing
             lmattivo(h) = Nothing
         Next
@@ -127,10 +130,11 @@ Partial Public Class MDIParent1
 
 
             Catch ex As Exception
-                reader1.Close()
+                Throw
             End Try
 
             Try
+                reader1.Close()
                 reader1 = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f22-it.txt", System.Text.Encoding.UTF8)
             Catch ex As Exception
             End Try
@@ -164,6 +168,7 @@ Partial Public Class MDIParent1
                 End If
 
             Loop Until sLinestot Is Nothing
+            reader1.Close()
             ' A single flagged item is enough to fail the NIOSH check.
             If t1 > 0 Then
                 verificaniosh(indice) = 0
@@ -194,9 +199,10 @@ Partial Public Class MDIParent1
 
 
             Catch ex As Exception
-                reader2.Close()
+                Throw
             End Try
             Try
+                reader2.Close()
                 reader2 = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f23-it.txt", System.Text.Encoding.UTF8)
 
             Catch ex As Exception
@@ -224,6 +230,7 @@ Partial Public Class MDIParent1
                 End If
 
             Loop Until sLinestot Is Nothing
+            reader2.Close()
 
             If t1 > 0 Then
 
@@ -287,7 +294,7 @@ Partial Public Class MDIParent1
 
                 ' sender has the form "FpF-K-1". F selects the form, and K is the second index of
                 ' attiva, so "Fp9-12-1" sets attiva(9, 12). cicloc indexes the per-cycle arrays,
-                ' which azzera clears for 0 to 100.
+                ' which azzera clears for 0 to 1000.
                 vettorea = Split(sender, "-")
                 If vettorea(0) = "Fp8" Then
                     If sender = "Fp8-1-1" Then
@@ -342,8 +349,11 @@ Partial Public Class MDIParent1
 
 
             End While
+            MyReader2.Close()
 
         End While
+        MyConnection.Close()
+        MyConnection1.Close()
 
 
     End Sub

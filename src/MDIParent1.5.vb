@@ -193,30 +193,30 @@ Partial Public Class MDIParent1
         End Try
 
         ' The checks run in sequence and the last match wins. For example, a score of 15 passes ">
-        ' 11.1" and then "14.1 to 22.5", so it ends as medium risk.
+        ' 11" and then "14.1 to 22.5", so it ends as medium risk.
         If fine = "1" And fine1 = "1" And fine2 = "1" Then
             If ocrad >= 0 And ocrad <= 11 Then
                 risultatoocrad = generale(42) & "- valore " & ocrad
             End If
-            If ocrad > 11.1 Then
+            If ocrad > 11 Then
                 risultatoocrad = "Rischio molto lieve- valore " & ocrad
             End If
             If ocrad >= 14.1 And ocrad <= 22.5 Then
                 risultatoocrad = "Rischio medio- valore " & ocrad
             End If
-            If ocrad > 22.6 Then
+            If ocrad > 22.5 Then
                 risultatoocrad = generale(38) & "- valore " & ocrad
             End If
             If spocras >= 0 And spocras <= 11 Then
                 risultatoocras = generale(42) & "- valore " & spocras
             End If
-            If spocras > 11.1 Then
+            If spocras > 11 Then
                 risultatoocras = "Rischio molto lieve- valore " & spocras
             End If
             If spocras >= 14.1 And spocras <= 22.5 Then
                 risultatoocras = "Rischio medio- valore " & spocras
             End If
-            If spocras > 22.6 Then
+            If spocras > 22.5 Then
                 risultatoocras = generale(38) & "- valore " & spocras
             End If
 

@@ -101,37 +101,37 @@ Module Module1
     Public nitb15 As Integer
     Public azionecorrente As Integer
     ''' <summary>
-    ''' The per-task arrays share the 0 to 100 index range. An index above 100 throws
+    ''' The per-task arrays share the 0 to 1000 index range. An index above 1000 throws
     ''' IndexOutOfRangeException.
     ''' </summary>
-    Public sostanzep(100) As Double
-    Public contasostanzep(100) As Double
-    Public ergopo(100) As Double
-    Public contaergopo(100) As Double
-    Public verificaniosh(100) As Integer
-    Public verificastrain(100) As Integer
-    Public dpi(100) As Double
-    Public contadpi(100) As Double
-    Public motivoniosh(100) As String
-    Public motivostrain(100) As String
-    Public risultatoverifica(100) As Integer
-    Public risultatoverifica1(100) As Integer
-    Public azea(100) As Double
-    Public contaazea(100) As Double
-    Public fisica(100) As Double
-    Public contafisica(100) As Double
-    Public azorgese(100) As Double
-    Public azorgdpi(100) As Double
-    Public azorg(100) As Double
-    Public contaazorg(100) As Double
-    Public contaazorgdpi(100) As Double
-    Public contaazorgese(100) As Double
-    Public ocrasi(100) As Integer
-    Public sindexsi(100) As Integer
-    Public halsi(100) As Integer
-    Public rulasi(100) As Integer
-    Public nioshattivo(100) As Integer
-    Public lmattivo(100) As Integer
+    Public sostanzep(1000) As Double
+    Public contasostanzep(1000) As Double
+    Public ergopo(1000) As Double
+    Public contaergopo(1000) As Double
+    Public verificaniosh(1000) As Integer
+    Public verificastrain(1000) As Integer
+    Public dpi(1000) As Double
+    Public contadpi(1000) As Double
+    Public motivoniosh(1000) As String
+    Public motivostrain(1000) As String
+    Public risultatoverifica(1000) As Integer
+    Public risultatoverifica1(1000) As Integer
+    Public azea(1000) As Double
+    Public contaazea(1000) As Double
+    Public fisica(1000) As Double
+    Public contafisica(1000) As Double
+    Public azorgese(1000) As Double
+    Public azorgdpi(1000) As Double
+    Public azorg(1000) As Double
+    Public contaazorg(1000) As Double
+    Public contaazorgdpi(1000) As Double
+    Public contaazorgese(1000) As Double
+    Public ocrasi(1000) As Integer
+    Public sindexsi(1000) As Integer
+    Public halsi(1000) As Integer
+    Public rulasi(1000) As Integer
+    Public nioshattivo(1000) As Integer
+    Public lmattivo(1000) As Integer
     Public spinta As Integer
     Public bytearray As Byte()
     Public ncontrolli2 As Integer
