@@ -22,10 +22,8 @@ Public Class Form8
         If opf.ShowDialog(Me) = DialogResult.OK Then
             nomefera = opf.FileName
             apertura = 0
-            ' As with File > New, an existing file at the chosen path is kept.
-            If Not IO.File.Exists(nomefera) Then
-                IO.File.Copy(Application.StartupPath + "\db1.mdb", nomefera, True)
-            End If
+            ' As with File > New, the template replaces a file the user chose to overwrite.
+            IO.File.Copy(Application.StartupPath + "\db1.mdb", nomefera, True)
             Me.Close()
         End If
     End Sub

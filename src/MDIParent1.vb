@@ -102,12 +102,9 @@ Partial Public Class MDIParent1
             myReader.Close()
             Me.TreeView1.ExpandAll()
             Try
-                ' An existing file at the chosen path is kept and used as it is. The template
-                ' db1.mdb is copied only when the path is new.
-                If System.IO.File.Exists(nomefera) Then
-                Else
-                    System.IO.File.Copy(Application.StartupPath + "\db1.mdb", nomefera, True)
-                End If
+                ' The template db1.mdb is copied to the chosen path, replacing a file the user chose
+                ' to overwrite.
+                System.IO.File.Copy(Application.StartupPath + "\db1.mdb", nomefera, True)
                 Form1.MdiParent = Me
                 Form1.Show()
                 Form1.Left = Me.Panel1.Width + 50

@@ -25,7 +25,7 @@
         Dim esistente As String = Valutazione("Cassa")
         Rispondi(Sub() MDIParent1.NewToolStripButton.PerformClick(), esistente)
         Assert.AreEqual(esistente, Form1.tb1(1).Text)
-        Assert.AreEqual(1L, Leggi(esistente, "SELECT COUNT(*) FROM ""5"""), "an existing file is kept")
+        Assert.AreEqual(0L, Leggi(esistente, "SELECT COUNT(*) FROM ""5"""), "an existing file is replaced by the template")
     End Sub
 
     <Test()> Public Sub AnnullareNuovaLasciaLaValutazioneCorrente()
@@ -48,6 +48,7 @@
         Rispondi(Sub() MDIParent1.OpenToolStripButton.PerformClick(), altra)
         Assert.AreEqual({"Magazzino"}, Azioni())
         Assert.AreEqual(altra, Form1.tb1(1).Text)
+        Assert.AreEqual({0, 0, 0, 0, 0}, {ocrasi(0), sindexsi(0), halsi(0), rulasi(0), attiva(8, 2)}, "the flags of the file opened before")
     End Sub
 
     <Test()> Public Sub DatiAziendaliSalvatiERivistiAllaRiapertura()
