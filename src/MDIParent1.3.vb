@@ -79,6 +79,7 @@ Partial Public Class MDIParent1
                 ' Nothing compares equal to "" in Visual Basic, so blank lines and the final pass
                 ' skip the parsing but still move the cursor down at the end of the loop.
                 If controllo5 <> "" Then
+                    selezionemin = ""
                     ' Each definition line is code;question;kind--label1--label2 and so on. The
                     ' code is class.item. Item 0 is a section heading, and any other item n reads
                     ' column n-1 of the data row. An item part that is not a whole number throws,
@@ -159,9 +160,15 @@ Partial Public Class MDIParent1
         spaziopdf = 10
         iazpdf = iazpdf - 20
         mypage.addText(generale(8), spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelveticaBold), 10)
-        ' Each worker takes 140 points: five 20-point steps and a 40-point gap. This loop adds no
-        ' page.
+        ' Each worker takes 140 points: five 20-point steps and a 40-point gap. Below 130 the page
+        ' gets its number and the next worker starts a new page at 750.
         Do While datareadermin1.Read = True
+            If iazpdf < 130 Then
+                pagecont = pagecont + 1
+                mypage.addText(generale(7) & pagecont, 300, 10, mydoc.getFontReference(predefinedFont.csHelvetica), 8)
+                mypage = mydoc.addPage
+                iazpdf = 750
+            End If
             spaziopdf = 10
             iazpdf = iazpdf - 20
 
@@ -199,12 +206,12 @@ Partial Public Class MDIParent1
         selezionemaxmin = "SELECT * FROM 5 order by id asc"
         Dim comandomaxmin2 As OleDbCommand = New OleDbCommand(selezionemaxmin, ConnectionToClientmaxmin3)
         Dim datareadermaxmin1 As OleDbDataReader = comandomaxmin2.ExecuteReader
-        Dim sceltamax(100) As Integer
+        Dim sceltamax(1000) As Integer
         ConnectionToClient3.Open()
         ' First pass over the workers. It adds the fine column of tables 14, 15 and 16 into
         ' sceltamax, indexed by worker id, before any of those forms is printed. A missing row or
         ' a fine value that cannot be added throws inside the Try, so that table adds nothing.
-        ' sceltamax has slots 0 to 100.
+        ' sceltamax has slots 0 to 1000, as the per-action arrays of Module1.
         Do While datareadermaxmin1.Read = True
             Dim ql As Object = 0
             Dim qll As Object = 0
@@ -316,6 +323,8 @@ Partial Public Class MDIParent1
                 Do
                     controllom = strm22.ReadLine()
                     If controllom <> "" Then
+                        selezionem = ""
+                        numfogm = ""
                         Dim linea3 As Object = Split(controllom, ";")
                         Dim ordine2 As Object = Split(linea3(0), ".")
                         Dim idclassc As Object = ordine2(0)
@@ -364,7 +373,7 @@ Partial Public Class MDIParent1
                                 risulta(datareadermaxmin3("id"))
                                 stringrisultnios = risultatoniosh
 
-                                ' Results longer than 150 characters are split on spaces. Words 1
+                                ' Results longer than 150 characters are split on spaces. Words 0
                                 ' to 10 go on one line at size 8, and the words from 11 on go on
                                 ' the next line at size 9.
                                 If Len(stringrisultnios) > 150 Then
@@ -376,7 +385,7 @@ Partial Public Class MDIParent1
                                     Dim arrnios As Object = UBound(arrdnios)
                                     Dim iappnios As Integer
                                     stringrisultnios = ""
-                                    For iappnios = 1 To 10
+                                    For iappnios = 0 To 10
                                         stringrisultnios = stringrisultnios & arrdnios(iappnios) & " "
                                     Next
                                     mypage.addText(stringrisultnios & " ", spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelvetica), 8)
@@ -474,7 +483,7 @@ Partial Public Class MDIParent1
                         ' 21 print only when fine is 1 in table 17 or 18, since sceltamax is
                         ' zeroed after form 16. When this gate is closed, the item line does not
                         ' move the cursor down at all.
-                        If i <= 13 Or q2 = "1" Or q1 = "1" Or sceltamax(datareadermaxmin3("id")) = 3 Then
+                        If i <= 13 OrElse q2 = "1" OrElse q1 = "1" OrElse sceltamax(datareadermaxmin3("id")) = 3 Then
                             If idcodclassc > 0 Then
                                 If idsceltomm = "tb" AndAlso zx > 0 Then
                                     selezionem = domandam.ToString
@@ -486,11 +495,11 @@ Partial Public Class MDIParent1
                                 End If
                                 If idsceltomm = "op" AndAlso zx > 0 Then
                                     selezionem = domandam.ToString
-                                    numfogm = ""
                                     If dataread5(idcodclassc - 1).ToString <> "-" Then
                                         ' An op value with no third part, or with an index beyond
                                         ' the labels, throws. The Catch leaves numfogm empty.
                                         Try
+                                            numfogm = ""
                                             Dim rispfinm As Object
                                             rispfinm = Split(dataread5(idcodclassc - 1).ToString, "-")(2)
                                             numfogm = rispostem(rispfinm)
@@ -513,7 +522,7 @@ Partial Public Class MDIParent1
                             ' spread over several lines. A question over 150 characters is split
                             ' after word 10, and so is a long answer. Otherwise the question
                             ' stands alone, and an answer over 150 characters is split after word
-                            ' 15.
+                            ' 15. Words are counted from 0.
                             If Len(selezionem & ": " & numfogm) > 160 Then
 
                                 If Len(selezionem) > 150 Then
@@ -524,7 +533,7 @@ Partial Public Class MDIParent1
                                     Dim arr As Object = UBound(arrd)
                                     Dim iapp As Integer
                                     selezionem = ""
-                                    For iapp = 1 To 10
+                                    For iapp = 0 To 10
                                         selezionem = selezionem & arrd(iapp) & " "
                                     Next
 
@@ -547,7 +556,7 @@ Partial Public Class MDIParent1
                                         Dim arr5 As Object = UBound(arrdd)
                                         Dim iapp5 As Integer
                                         numfogm = ""
-                                        For iapp5 = 1 To 10
+                                        For iapp5 = 0 To 10
                                             numfogm = numfogm & arrdd(iapp5) & " "
                                         Next
 
@@ -556,6 +565,8 @@ Partial Public Class MDIParent1
                                         For iapp5 = 11 To UBound(arrdd)
                                             numfogm = numfogm & arrdd(iapp5) & " "
                                         Next
+                                        spaziopdf = 10
+                                        iazpdf = iazpdf - 10
                                     End If
                                     mypage.addText(numfogm, spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelvetica), 8)
                                 Else
@@ -571,7 +582,7 @@ Partial Public Class MDIParent1
                                         Dim arr5 As Object = UBound(arrdd)
                                         Dim iapp5 As Integer
                                         numfogm = ""
-                                        For iapp5 = 1 To 15
+                                        For iapp5 = 0 To 15
                                             numfogm = numfogm & arrdd(iapp5) & " "
                                         Next
                                         spaziopdf = 10
@@ -620,6 +631,7 @@ Partial Public Class MDIParent1
                 End If
             Next
         Loop
+        ConnectionToClientmaxmin3.Close()
         ' Numbers the last form page and starts the action summary on a new page.
         pagecont = pagecont + 1
         mypage.addText(generale(7) & pagecont, 300, 10, mydoc.getFontReference(predefinedFont.csHelvetica), 8)
@@ -1045,8 +1057,6 @@ Partial Public Class MDIParent1
                     Call .createPDF(opts)
                 End With
                 Dim processo4 As New Process
-                ' The worker connection from the form pass has stayed open until this point.
-                ConnectionToClientmaxmin3.Close()
                 With processo4
                     ' The open verb hands the saved file to the default PDF viewer through the
                     ' shell.
