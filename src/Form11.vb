@@ -259,15 +259,15 @@ Public Class Form11
             ' least four fields separated by ";".
             If ritorno <> "" Then
 
-                Dim tipotrawaitings As String = azio(0)
-                Dim trawaitingsstato As String = azio(1)
-                Dim tppor As String = azio(2)
-                Dim totpor As Object = azio(3)
+                Dim idnodo As String = azio(0)
+                Dim padrenodo As String = azio(1)
+                Dim testonodo As String = azio(2)
+                Dim tiponodo As Object = azio(3)
 
-                If trawaitingsstato <> "0" Then                             ' cerco azione attiva
-                    ' Only entries of type 7 with a state other than "0" get their child nodes
-                    ' rebuilt from table 5.
-                    If tipotrawaitings = 7 Then   'cerco che siano azioni trawaitings
+                If padrenodo <> "0" Then                             ' cerco azione attiva
+                    ' Only the outline entry with id 7 and a parent other than "0" gets its child
+                    ' nodes rebuilt from table 5.
+                    If idnodo = 7 Then   'cerco che siano azioni
 
                         connessione.Open()
 
@@ -481,13 +481,13 @@ Public Class Form11
 
             If ritorno <> "" Then
 
-                Dim tipotrawaitings As String = azio(0)
-                Dim trawaitingsstato As String = azio(1)
-                Dim tppor As String = azio(2)
-                Dim totpor As Object = azio(3)
+                Dim idnodo As String = azio(0)
+                Dim padrenodo As String = azio(1)
+                Dim testonodo As String = azio(2)
+                Dim tiponodo As Object = azio(3)
 
-                If trawaitingsstato <> "0" Then                             ' cerco azione attiva
-                    If tipotrawaitings = 7 Then
+                If padrenodo <> "0" Then                             ' cerco azione attiva
+                    If idnodo = 7 Then
                         connessione.Open()
 
                         Dim readera As Object
