@@ -29,7 +29,6 @@ Public Class Form1
         Dim D As Object
         Dim FlowLayoutPanel0(100) As FlowLayoutPanel
         Dim stringaout(100) As String
-        Dim asterisco As Double
         Dim val0 As Object
         Dim testo As String
         FlowLayoutPanel1.Height = 850
@@ -130,7 +129,6 @@ Public Class Form1
         Next
 
         insert1 = insert1 + ")"
-        insert2 = insert2
         insertquery = insertquery + nomefera
         Dim cn As New System.Data.OleDb.OleDbConnection(insertquery)
 
@@ -171,10 +169,7 @@ Public Class Form1
     End Sub
 
     Public Sub creoelementi()
-        Dim objReader0 As System.IO.StreamReader
         Dim select1 As System.Data.OleDb.OleDbCommand
-        Dim FlowLayoutPanel9
-        Dim objLabel01
         Dim testo2 As String
         Dim testo3, testo4, testo5
         Dim selectQuery2 = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
@@ -218,7 +213,7 @@ Public Class Form1
                     Dim testo7 = testo3(2)
 
                     If oggetto10 = 0 Then
-                        Me.Text = testo6.ToString()
+                        Me.Text = testo6
                     End If
 
                     If oggetto10 > 0 Then
@@ -231,7 +226,7 @@ Public Class Form1
 
                         lb1(oggetto10).Parent = FlowLayoutPanel1
 
-                        lb1(oggetto10).Text = testo6.ToString()
+                        lb1(oggetto10).Text = testo6
 
                         lb1(oggetto10).Name = String.Format("l{0}", oggetto10)
 

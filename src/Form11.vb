@@ -8,13 +8,7 @@ Public Class Form11
     Private Sub Form11_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ins As Object
         Dim linkfile As Object
-        Dim nodo As String
-        Dim attributi As String
-        Dim ordine As String
-        Dim sel As String
-        Dim azione As String
         Dim c As OleDbConnection
-        Dim z As Integer
 
         ' The window and button captions come from generale at fixed indexes.
         Me.Text = generale(104)
@@ -242,7 +236,6 @@ Public Class Form11
         ' reordered table.
         MDIParent1.TreeView1.Nodes.Clear()
 
-        Dim azione As String
         Const tabella As String = "5"
         Dim ritorno As String
         Dim Sread As StreamReader
@@ -466,7 +459,6 @@ Public Class Form11
 
         MDIParent1.TreeView1.Nodes.Clear()
 
-        Dim azione As String
         Const tabella As String = "5"
         Dim ritorno As String
         Dim Sread As StreamReader

@@ -22,7 +22,7 @@ Public Class Form13
             Try
 
                 ' Lines of two characters or fewer are skipped.
-                If testo3.ToString.Length > 2 Then
+                If testo3.Length > 2 Then
                     ' A line reads "code-name": the code goes to lingua, the name to the list, at
                     ' the same index. A line without the dash adds neither.
                     Dim line2 As Object = testo3.Split("-")
@@ -45,7 +45,7 @@ Public Class Form13
 
         ' SelectedIndex works as an index into lingua only because both were filled in the same
         ' order.
-        variabilelingua = lingua(ListBox1.SelectedIndex.ToString)
+        variabilelingua = lingua(ListBox1.SelectedIndex)
         Dim fs4 As FileStream = File.Create(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\setuplingue.txt")
         Dim encoding As UTF8Encoding = New System.Text.UTF8Encoding(True)
         ' GetBytes writes no BOM even with UTF8Encoding(True), so the file holds only the code.

@@ -6,7 +6,6 @@ Public Class Form9
     ''' first.
     ''' </summary>
     Private Sub riprendiattiva(ByVal cicloc As Integer)
-        Dim andato As Integer
         Dim sperimentale As OleDbDataReader
         Dim proprieta As String
         Dim nomediv() As String
@@ -156,7 +155,6 @@ Public Class Form9
 
         Dim mediat As Object
         mediat = 0
-        Dim yy As Object
         Dim sperimentales As Object
         Dim ocraattivo, nioshatt, lmatt, sindexattivo, halattivo, rulattivo As Object
 
@@ -170,11 +168,10 @@ Public Class Form9
             sindexattivo = ""
             halattivo = ""
             rulattivo = ""
-            yy = i
 
             ' Every id from 1 to ncicli must exist in table 5. If one is missing, Read returns
             ' False and reading column "1" below raises an exception.
-            Dim ddd2 As New OleDbCommand("SELECT * FROM 5 WHERE id = " & yy & " order by id asc", dbcentrale2)
+            Dim ddd2 As New OleDbCommand("SELECT * FROM 5 WHERE id = " & i & " order by id asc", dbcentrale2)
             sperimentales = ddd2.ExecuteReader
             sperimentales.Read()
             ' Each method found for the cycle gets its own child node, always in this order: Ocra,
@@ -249,8 +246,6 @@ Public Class Form9
     End Sub
 
     Private Sub salvaattiva(ByVal ogged As String, ByVal cicloc As Integer, ByVal selez As Integer, ByVal ind As String)
-        Dim cippa As Object
-        Dim cippaselez As Object
         Dim proprieta, stringa As String
 
         proprieta = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
@@ -288,12 +283,11 @@ Public Class Form9
         Try
             ' An update touching exactly one row ends here. Any other count, zero included, falls
             ' through to the insert.
-            Dim rowInserted As Integer = dbcommup.ExecuteNonQuery()
-            If rowInserted = 1 Then
+            If dbcommup.ExecuteNonQuery() = 1 Then
                 dbs.Close()
                 Exit Sub
             Else
-                Dim rowInsert As Integer = dbcomm.ExecuteNonQuery()
+                dbcomm.ExecuteNonQuery()
                 dbs.Close()
             End If
         Catch ex As Exception

@@ -20,12 +20,12 @@ Partial Public Class MDIParent1
             Form13.Left = 360
         Else
             Dim reader As Object = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\setuplingue.txt", System.Text.Encoding.UTF8)
-            ' At end of file linea is Nothing, so ToString throws and the exception is swallowed.
+            ' At end of file linea is Nothing, so Length throws and the exception is swallowed.
             ' The last two-character line wins as the language code.
             Do
                 linea = reader.ReadLine
                 Try
-                    If linea.ToString.Length = 2 Then
+                    If linea.Length = 2 Then
                         variabilelingua = linea
                     End If
                 Catch v As Exception

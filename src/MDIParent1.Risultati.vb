@@ -9,8 +9,7 @@ Partial Public Class MDIParent1
     ''' its enabled flag, and a score from the "rischio" row replaces it only when that section's
     ''' "fine" flag equals 1.
     ''' </summary>
-    Private Sub risulta(ByVal indicea As Integer)
-        Dim i = indicea
+    Private Sub risulta(ByVal i As Integer)
         verifiche(i)
         risultatoniosh = ""
         If nioshattivo(i) = 1 Then

@@ -104,22 +104,22 @@ Partial Public Class MDIParent1
                         spaziopdf = 10
                         iazpdf = iazpdf - 20
 
-                        mypage.addText(domandamin.ToString, spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelveticaBold), 10)
+                        mypage.addText(domandamin, spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelveticaBold), 10)
                     End If
                     If idcodclasscmin > 0 Then
                         ' tb prints the stored value as it is.
                         If idsceltomin = "tb" AndAlso zx > 0 Then
-                            selezionemin = domandamin.ToString
+                            selezionemin = domandamin
                             numfog = datareader3(idcodclasscmin - 1)
                         End If
                         ' cb values are stored as two parts joined by --, and the second part is
                         ' printed.
                         If idsceltomin = "cb" AndAlso zx > 0 Then
-                            selezionemin = domandamin.ToString
+                            selezionemin = domandamin
                             numfog = Split(datareader3(idcodclasscmin - 1).ToString, "--")(1)
                         End If
                         If idsceltomin = "op" AndAlso zx > 0 Then
-                            selezionemin = domandamin.ToString
+                            selezionemin = domandamin
                             ' op values are stored as three dash-separated parts. The third part
                             ' indexes rispostemin, whose index 0 is the kind, so with op--Yes--No
                             ' a stored third part of 2 prints No. A bare - means nothing was
@@ -349,7 +349,7 @@ Partial Public Class MDIParent1
 
                             ' Headings show the question text followed by the worker's column 1
                             ' from table 5.
-                            mypage.addText(domandam.ToString & " " & datareadermaxmin3("1"), spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelveticaBold), 10)
+                            mypage.addText(domandam & " " & datareadermaxmin3("1"), spaziopdf, iazpdf, mydoc.getFontReference(predefinedFont.csHelveticaBold), 10)
                             If i = 14 Then
                                 spaziopdf = 10
                                 iazpdf = iazpdf - 10
@@ -382,7 +382,6 @@ Partial Public Class MDIParent1
                                     iazpdf = iazpdf - 10
                                     Dim arrdnios As Object
                                     arrdnios = Split(stringrisultnios, " ")
-                                    Dim arrnios As Object = UBound(arrdnios)
                                     Dim iappnios As Integer
                                     stringrisultnios = ""
                                     For iappnios = 0 To 10
@@ -420,7 +419,6 @@ Partial Public Class MDIParent1
                                     iazpdf = iazpdf - 10
                                     Dim arrdlm As Object
                                     arrdlm = Split(stringrisultlm, " ")
-                                    Dim arrlm As Object = UBound(arrdlm)
                                     Dim iapplm As Integer
                                     stringrisultlm = ""
                                     For iapplm = 0 To 15
@@ -486,15 +484,15 @@ Partial Public Class MDIParent1
                         If i <= 13 OrElse q2 = "1" OrElse q1 = "1" OrElse sceltamax(datareadermaxmin3("id")) = 3 Then
                             If idcodclassc > 0 Then
                                 If idsceltomm = "tb" AndAlso zx > 0 Then
-                                    selezionem = domandam.ToString
+                                    selezionem = domandam
                                     numfogm = dataread5(idcodclassc - 1)
                                 End If
                                 If idsceltomm = "cb" AndAlso zx > 0 Then
-                                    selezionem = domandam.ToString
+                                    selezionem = domandam
                                     numfogm = Split(dataread5(idcodclassc - 1).ToString, "--")(1)
                                 End If
                                 If idsceltomm = "op" AndAlso zx > 0 Then
-                                    selezionem = domandam.ToString
+                                    selezionem = domandam
                                     If dataread5(idcodclassc - 1).ToString <> "-" Then
                                         ' An op value with no third part, or with an index beyond
                                         ' the labels, throws. The Catch leaves numfogm empty.
@@ -530,7 +528,6 @@ Partial Public Class MDIParent1
 
                                     Dim arrd As Object
                                     arrd = Split(selezionem, " ")
-                                    Dim arr As Object = UBound(arrd)
                                     Dim iapp As Integer
                                     selezionem = ""
                                     For iapp = 0 To 10
@@ -553,7 +550,6 @@ Partial Public Class MDIParent1
 
                                         Dim arrdd As Object
                                         arrdd = Split(numfogm, " ")
-                                        Dim arr5 As Object = UBound(arrdd)
                                         Dim iapp5 As Integer
                                         numfogm = ""
                                         For iapp5 = 0 To 10
@@ -579,7 +575,6 @@ Partial Public Class MDIParent1
 
                                         Dim arrdd As Object
                                         arrdd = Split(numfogm, " ")
-                                        Dim arr5 As Object = UBound(arrdd)
                                         Dim iapp5 As Integer
                                         numfogm = ""
                                         For iapp5 = 0 To 15
@@ -1050,17 +1045,15 @@ Partial Public Class MDIParent1
                 percorso2 = SaveFileDialog1.FileName
             End If
 
-            Dim opts As Object = percorso2
-
             If percorso2 <> "" Then
                 With mydoc
-                    Call .createPDF(opts)
+                    Call .createPDF(percorso2)
                 End With
                 Dim processo4 As New Process
                 With processo4
                     ' The open verb hands the saved file to the default PDF viewer through the
                     ' shell.
-                    .StartInfo.FileName = opts
+                    .StartInfo.FileName = percorso2
                     .StartInfo.Verb = "open"
                     .Start()
                 End With

@@ -105,7 +105,6 @@ Partial Public Class MDIParent1
     ''' (strain) checklists, and sets the pass flags and reasons for that index.
     ''' </summary>
     Sub verifiche(ByVal indice As Integer)
-        Dim id4 = indice
         ' Both results stay 0 when no row has this id, because the loops below never run.
         risultatoverifica(indice) = 0
         risultatoverifica1(indice) = 0
@@ -120,7 +119,7 @@ Partial Public Class MDIParent1
         Dim MyConnectionA As New OleDbConnection(stringa)
 
         MyConnectionA.Open()
-        Dim commandeseg = New OleDbCommand("SELECT * FROM 22 where id=" & id4, MyConnectionA)
+        Dim commandeseg = New OleDbCommand("SELECT * FROM 22 where id=" & indice, MyConnectionA)
         Dim readerd As OleDb.OleDbDataReader = commandeseg.ExecuteReader()
 
         While readerd.Read
@@ -188,7 +187,7 @@ Partial Public Class MDIParent1
 
         MyConnectionA = New OleDbConnection(stringa)
         MyConnectionA.Open()
-        Dim commandeseg1 = New OleDbCommand("SELECT * FROM 23 where id=" & id4, MyConnectionA)
+        Dim commandeseg1 = New OleDbCommand("SELECT * FROM 23 where id=" & indice, MyConnectionA)
         Dim readerd1 As OleDb.OleDbDataReader = commandeseg1.ExecuteReader()
 
         While readerd1.Read

@@ -64,7 +64,6 @@ Partial Public Class MDIParent1
             Me.Panel1.Height = Me.Height - 105
             Me.TreeView1.Nodes.Clear()
             ' carica alberatura
-            Dim radice As String
             Dim titolo As String
             Dim padre As String
             Dim objVoce As String
@@ -117,18 +116,13 @@ Partial Public Class MDIParent1
 
     Private Sub OpenFile(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click, OpenToolStripButton.Click
         apertura = 0
-        Dim nome As String
-        Dim cc As String
         Dim objVoce As String
         Dim objVar As String
-        Dim radice As String
         Dim titolo As String
         Dim objValore As Object
         Dim padre As String
         Dim ofd As New OpenFileDialog()
         Dim objValori As Array, myReader As StreamReader
-        Dim objValore2 As Integer
-        Dim objValoree As String
         Dim myConn As OleDbConnection
         Dim myCommand As OleDbCommand
         Dim myReader1 As OleDbDataReader
@@ -291,15 +285,12 @@ Partial Public Class MDIParent1
     ''' </summary>
     Public Sub aggiorna()
         TreeView1.Nodes.Clear()
-        Dim radice As String
         Dim titolo
         Dim padre
         Dim objVoce As Object
         Dim objValore As Object
         Dim objVar
         Dim objValori As Object, myReader As StreamReader
-        Dim objValore2 As Integer
-        Dim objValoree As String
         Dim myConn As OleDbConnection
         Dim myCommand As OleDbCommand
         Dim myReader1 As OleDbDataReader
