@@ -3,7 +3,6 @@ Imports System.Resources
 Imports System.Text
 Imports System.IO
 Partial Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintToolStripButton As System.Windows.Forms.ToolStripButton

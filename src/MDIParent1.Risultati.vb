@@ -2,7 +2,6 @@ Imports System.Data.OleDb
 Imports System.IO
 
 Partial Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Builds the verdict strings for workstation i. Each method first gets a default verdict from

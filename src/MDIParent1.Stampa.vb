@@ -9,7 +9,6 @@ Imports System.Windows.Forms
 
 
 Partial Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Builds the report in order: a cover page, company data from table 1, the worker list from

@@ -2,7 +2,6 @@ Imports System.Data.OleDb
 Imports System.IO
 
 Partial Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Resets the shared assessment state. Counters and the per-cycle arrays for indices 0 to 1000

@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Data.OleDb
 
 Partial Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents OpenToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
