@@ -223,15 +223,15 @@ Partial Public Class MDIParent1
         If fine4 = "1" Then
 
             lm = lettore.Item("lm")
-            If Convert.ToDouble(lm) <= 0.75 Then
+            If lm <= 0.75 Then
                 risultatolm = generale(28)
             End If
 
-            If Convert.ToDouble(lm) >= 0.76 And Convert.ToDouble(lm) <= 1.25 Then
+            If lm >= 0.76 And lm <= 1.25 Then
                 risultatolm = generale(29)
             End If
 
-            If Convert.ToDouble(lm) > 1.25 And lm <= 3 Then
+            If lm > 1.25 And lm <= 3 Then
                 risultatolm = generale(30)
             End If
 
